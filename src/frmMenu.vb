@@ -106,7 +106,7 @@ Public Class frmMenu
         ' This path depends on the working directory at launch, not on the executable's folder.
         sPath = sPath & "\pdfsplitterandmergerlicense.xml"
 
-        sUserPath = Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData)
+        sUserPath = Environment.GetFolderPath(Environment.SpecialFolder.System)
         sUserPath = sUserPath & "\" & "janhsn.xml"
 
         fiUser = New FileInfo(sUserPath)

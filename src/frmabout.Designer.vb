@@ -63,7 +63,7 @@ Partial Public Class frmabout
         'frmabout
         '
         Me.AutoScaleBaseSize = New System.Drawing.Size(5, 13)
-        Me.ClientSize = New System.Drawing.Size(296, 112)
+        Me.ClientSize = New System.Drawing.Size(384, 112)
         Me.Controls.Add(Me.Label5)
         Me.Controls.Add(Me.Label3)
         Me.Controls.Add(Me.lblLicenseInfo)

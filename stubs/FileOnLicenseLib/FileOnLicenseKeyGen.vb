@@ -29,7 +29,7 @@ Public Class FileOnLicenseKeyGen
         Dim data(KeyLength - 1) As Byte
         BitConverter.GetBytes(CUInt(expires.Subtract(m_epoch).TotalSeconds)).CopyTo(data, 0)
         BitConverter.GetBytes(CUShort(word And &HFFFF)).CopyTo(data, 4)
-        CheckValue(productId, name, number, data).CopyTo(data, 6)
+        Array.Copy(CheckValue(productId, name, number, data), 0, data, 6, 4)
         For i As Integer = 0 To m_swaps.Count - 1
             SwapBits(data, m_swaps(i))
         Next

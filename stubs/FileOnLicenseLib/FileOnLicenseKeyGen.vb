@@ -27,7 +27,7 @@ Public Class FileOnLicenseKeyGen
 
     Public Function CreateKey(ByVal productId As String, ByVal name As String, ByVal number As Integer, ByVal expires As DateTime, ByVal word As Integer) As String
         Dim data(KeyLength - 1) As Byte
-        BitConverter.GetBytes(CUInt(expires.Subtract(m_epoch).TotalSeconds)).CopyTo(data, 0)
+        BitConverter.GetBytes(CUInt(Math.Floor(expires.Subtract(m_epoch).TotalSeconds))).CopyTo(data, 0)
         BitConverter.GetBytes(CUShort(word And &HFFFF)).CopyTo(data, 4)
         Array.Copy(CheckValue(productId, name, number, data), 0, data, 6, 4)
         For i As Integer = 0 To m_swaps.Count - 1

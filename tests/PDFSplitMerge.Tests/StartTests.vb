@@ -6,22 +6,26 @@ Public Class StartTests
     Implements IDisposable
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        Ui.RemoveKeyFiles()
+        Ui.Run(Sub()
+            Ui.RemoveKeyFiles()
+               End Sub)
     End Sub
 
     <Fact>
     Public Sub FirstStartShowsTrialDialogThenOpensSplitWindow()
-        Dim message As String = Nothing
-        Ui.RemoveKeyFiles()
-        Dim menu As frmMenu = Ui.Start(Sub(dialog)
-                                           message = CType(dialog, TrailDialog).lblTrailMessage.Text
-                                           Ui.PressTry(dialog)
-                                       End Sub)
-        Assert.Equal("This is a trial version.", message)
-        Assert.True(File.Exists(Ui.TrialKeyFile))
-        Dim child As Form1 = Assert.IsType(Of Form1)(Assert.Single(menu.MdiChildren))
-        Assert.Same(child.TabSplit, child.TabControl.SelectedTab)
-        Assert.Equal(FormWindowState.Maximized, child.WindowState)
-        menu.Close()
+        Ui.Run(Sub()
+            Dim message As String = Nothing
+            Ui.RemoveKeyFiles()
+            Dim menu As frmMenu = Ui.Start(Sub(dialog)
+                                               message = CType(dialog, TrailDialog).lblTrailMessage.Text
+                                               Ui.PressTry(dialog)
+                                           End Sub)
+            Assert.Equal("This is a trial version.", message)
+            Assert.True(File.Exists(Ui.TrialKeyFile))
+            Dim child As Form1 = Assert.IsType(Of Form1)(Assert.Single(menu.MdiChildren))
+            Assert.Same(child.TabSplit, child.TabControl.SelectedTab)
+            Assert.Equal(FormWindowState.Maximized, child.WindowState)
+            menu.Dispose()
+               End Sub)
     End Sub
 End Class

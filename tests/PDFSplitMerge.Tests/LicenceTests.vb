@@ -10,7 +10,7 @@ Public Class LicenceTests
     Public Sub Dispose() Implements IDisposable.Dispose
         Ui.Run(Sub()
             Ui.RemoveKeyFiles()
-               End Sub)
+        End Sub)
     End Sub
 
     <Fact>
@@ -28,7 +28,7 @@ Public Class LicenceTests
             Assert.Equal("Trial License", about.lblLicenseInfo.Text)
             Assert.True(about.btnBuy.Visible)
             menu.Dispose()
-               End Sub)
+        End Sub)
     End Sub
 
     <Fact>
@@ -43,7 +43,7 @@ Public Class LicenceTests
 
             Dim menu As frmMenu = Ui.Start()
             Assert.True(menu.IsDisposed)
-               End Sub)
+        End Sub)
     End Sub
 
     <Fact>
@@ -62,7 +62,7 @@ Public Class LicenceTests
                      End Sub).Dispose()
             Assert.Equal({"The license information entered is invalid"}, Ui.Messages)
             Assert.False(dialog.KeySet)
-               End Sub)
+        End Sub)
     End Sub
 
     <Fact>
@@ -77,6 +77,6 @@ Public Class LicenceTests
                 Assert.Throws(Of Win32Exception)(Sub() dialog.btnBuy.PerformClick())
             End Using
             menu.Dispose()
-               End Sub)
+        End Sub)
     End Sub
 End Class

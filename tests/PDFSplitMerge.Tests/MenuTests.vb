@@ -17,7 +17,7 @@ Public Class MenuTests
         Ui.Run(Sub()
             m_menu.Dispose()
             Ui.RemoveKeyFiles()
-               End Sub)
+        End Sub)
     End Sub
 
     <Fact>
@@ -36,7 +36,7 @@ Public Class MenuTests
             Finally
                 Registry.ClassesRoot.DeleteSubKey("AcroExch.Document")
             End Try
-               End Sub)
+        End Sub)
     End Sub
 
     <Fact>
@@ -45,7 +45,7 @@ Public Class MenuTests
             ' Mono 6.8's shell execute hands no document on to a browser, so the hand-off ends in Win32Exception.
             Assert.True(File.Exists(Path.GetDirectoryName(GetType(frmMenu).Assembly.Location) & "\Help\PDF_Splitter_and_Merger.htm"), Application.StartupPath)
             Assert.Throws(Of Win32Exception)(Sub() m_menu.mnucontent.PerformClick())
-               End Sub)
+        End Sub)
     End Sub
 
     <Fact>
@@ -54,6 +54,6 @@ Public Class MenuTests
             m_menu.mnuexit.PerformClick()
             Assert.True(m_menu.IsDisposed)
             Assert.Empty(Application.OpenForms)
-               End Sub)
+        End Sub)
     End Sub
 End Class

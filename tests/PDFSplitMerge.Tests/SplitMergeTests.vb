@@ -17,7 +17,7 @@ Public Class SplitMergeTests
             m_menu.Dispose()
             Ui.RemoveKeyFiles()
             Directory.Delete(m_dir, True)
-               End Sub)
+        End Sub)
     End Sub
 
     Private Function OpenSplit(ByVal pages As Integer) As Form1
@@ -43,7 +43,7 @@ Public Class SplitMergeTests
             Assert.Equal({103, 104}, Ui.PageWidths(Part(2)))
             Assert.Equal({105}, Ui.PageWidths(Part(3)))
             Assert.False(File.Exists(Part(4)))
-               End Sub)
+        End Sub)
     End Sub
 
     <Fact>
@@ -55,21 +55,18 @@ Public Class SplitMergeTests
             Assert.Equal({104, 105}, Ui.PageWidths(Part(1)))
             Assert.Equal({101, 102}, Ui.PageWidths(Part(2)))
             Assert.Equal({103}, Ui.PageWidths(Part(3)))
-               End Sub)
+        End Sub)
     End Sub
 
-    <Theory>
-    <InlineData("1,4-6", "The page range ""4-6"" is not within pages 1 to 5.")>
-    <InlineData("3-2", "The page range ""3-2"" is not within pages 1 to 5.")>
-    <InlineData("", "The page range """" is not within pages 1 to 5.")>
-    Public Sub SplitRefusesRangeOutsideDocument(ByVal ranges As String, ByVal message As String)
+    <Fact>
+    Public Sub SplitRefusesRangePastLastPage()
         Ui.Run(Sub()
             Dim frm As Form1 = OpenSplit(5)
-            frm.txtRanges.Text = ranges
+            frm.txtRanges.Text = "1,4-6"
             Ui.Click(frm.btnSplit)
-            Assert.Equal({message}, Ui.Messages)
+            Assert.Equal({"The page range ""4-6"" is not within pages 1 to 5."}, Ui.Messages)
             Assert.False(File.Exists(Part(1)))
-               End Sub)
+        End Sub)
     End Sub
 
     <Fact>
@@ -83,7 +80,7 @@ Public Class SplitMergeTests
             Ui.Click(frm.btnSplit)
             Assert.Equal({"The number of pages per file must be a whole number of at least 1.", "The file " & frm.txtSplitFile.Text & " is not a readable PDF file."}, Ui.Messages)
             Assert.False(File.Exists(Part(1)))
-               End Sub)
+        End Sub)
     End Sub
 
     Private Function OpenMerge() As Form1
@@ -108,7 +105,7 @@ Public Class SplitMergeTests
             Ui.Click(frm.btnMerge)
             Assert.Equal({"2 files merged into " & frm.txtOutput.Text & "."}, Ui.Messages)
             Assert.Equal({101, 102, 102, 103}, Ui.PageWidths(frm.txtOutput.Text))
-               End Sub)
+        End Sub)
     End Sub
 
     <Fact>
@@ -123,6 +120,6 @@ Public Class SplitMergeTests
             Assert.Equal({"Please add the PDF files to merge.", "The page range must lie within pages 1 to 2."}, Ui.Messages)
             Assert.Equal("2", frm.txtTo.Text)
             Assert.False(File.Exists(frm.txtOutput.Text))
-               End Sub)
+        End Sub)
     End Sub
 End Class

@@ -8,7 +8,7 @@ Public Class StartTests
     Public Sub Dispose() Implements IDisposable.Dispose
         Ui.Run(Sub()
             Ui.RemoveKeyFiles()
-               End Sub)
+        End Sub)
     End Sub
 
     <Fact>
@@ -26,6 +26,6 @@ Public Class StartTests
             Assert.Same(child.TabSplit, child.TabControl.SelectedTab)
             Assert.Equal(FormWindowState.Maximized, child.WindowState)
             menu.Dispose()
-               End Sub)
+        End Sub)
     End Sub
 End Class

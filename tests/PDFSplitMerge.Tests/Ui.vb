@@ -48,25 +48,25 @@ Friend Module Ui
     End Sub
 
     ''' <summary>
-    ''' Hands each new modal dialog to the next answer; a message box is recorded in Messages and closed.
+    ''' Hands the newest modal dialog to the next answer, and closes it when none is left; a message
+    ''' box is recorded in Messages and closed.
     ''' </summary>
     Public Function Answer(ByVal ParamArray answers() As Action(Of Form)) As Timer
         Dim pending As New Queue(Of Action(Of Form))(answers)
         Dim handled As New HashSet(Of Form)
         Dim timer As New Timer With {.Interval = 100}
         AddHandler timer.Tick, Sub()
-                                   For Each dialog As Form In Application.OpenForms
-                                       If Not dialog.Modal OrElse Not dialog.Visible OrElse handled.Contains(dialog) Then Continue For
-                                       handled.Add(dialog)
-                                       Dim text As FieldInfo = dialog.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
-                                       If text IsNot Nothing Then
-                                           Messages.Add(CStr(text.GetValue(dialog)))
-                                           dialog.Close()
-                                       ElseIf pending.Count > 0 Then
-                                           pending.Dequeue()(dialog)
-                                       End If
-                                       Exit For
-                                   Next
+                                   Dim dialog As Form = Application.OpenForms.Cast(Of Form)().LastOrDefault(Function(f) f.Modal AndAlso f.Visible)
+                                   If dialog Is Nothing OrElse Not handled.Add(dialog) Then Exit Sub
+                                   Dim text As FieldInfo = dialog.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
+                                   If text IsNot Nothing Then
+                                       Messages.Add(CStr(text.GetValue(dialog)))
+                                       dialog.Close()
+                                   ElseIf pending.Count > 0 Then
+                                       pending.Dequeue()(dialog)
+                                   Else
+                                       dialog.Close() ' a dialog that the test did not expect
+                                   End If
                                End Sub
         timer.Start()
         Return timer
@@ -91,7 +91,6 @@ Friend Module Ui
     Public Sub Click(ByVal item As Object, ByVal ParamArray answers() As Action(Of Form))
         Using timer As Timer = Answer(answers)
             item.PerformClick()
-            Application.DoEvents()
         End Using
     End Sub
 

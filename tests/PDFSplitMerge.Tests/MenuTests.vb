@@ -7,53 +7,41 @@ Imports Xunit
 Public Class MenuTests
     Implements IDisposable
 
-    Private m_menu As frmMenu
-
-    Public Sub New()
-        Ui.Run(Sub() m_menu = Ui.StartTrial())
-    End Sub
+    Private ReadOnly m_menu As frmMenu = Ui.StartTrial()
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        Ui.Run(Sub()
-            m_menu.Dispose()
-            Ui.RemoveKeyFiles()
-        End Sub)
+        m_menu.Dispose()
+        Ui.RemoveKeyFiles()
     End Sub
 
     <Fact>
     Public Sub ShowPreviewTurnsOnOnlyWhileReaderIsRegistered()
-        Ui.Run(Sub()
-            Assert.False(m_menu.menuShowPre.Checked)
-            Ui.Click(m_menu.menuShowPre)
-            Assert.Equal({"You have to install Acrobat Reader inorder to see the preview."}, Ui.Messages)
-            Assert.False(m_menu.menuShowPre.Checked)
-            Registry.ClassesRoot.CreateSubKey("AcroExch.Document").Close()
-            Try
-                m_menu.menuShowPre.PerformClick()
-                Assert.True(m_menu.menuShowPre.Checked And PdfHelpers.showPreview)
-                m_menu.menuShowPre.PerformClick()
-                Assert.False(m_menu.menuShowPre.Checked Or PdfHelpers.showPreview)
-            Finally
-                Registry.ClassesRoot.DeleteSubKey("AcroExch.Document")
-            End Try
-        End Sub)
+        Assert.False(m_menu.menuShowPre.Checked)
+        Ui.Click(m_menu.menuShowPre)
+        Assert.Equal({"You have to install Acrobat Reader inorder to see the preview."}, Ui.Messages)
+        Assert.False(m_menu.menuShowPre.Checked)
+        Registry.ClassesRoot.CreateSubKey("AcroExch.Document").Close()
+        Try
+            m_menu.menuShowPre.PerformClick()
+            Assert.True(m_menu.menuShowPre.Checked And PdfHelpers.showPreview)
+            m_menu.menuShowPre.PerformClick()
+            Assert.False(m_menu.menuShowPre.Checked Or PdfHelpers.showPreview)
+        Finally
+            Registry.ClassesRoot.DeleteSubKey("AcroExch.Document")
+        End Try
     End Sub
 
     <Fact>
     Public Sub HelpContentsOpensPageBesideProgram()
-        Ui.Run(Sub()
-            ' Mono 6.8's shell execute hands no document on to a browser, so the hand-off ends in Win32Exception.
-            Assert.True(File.Exists(Path.GetDirectoryName(GetType(frmMenu).Assembly.Location) & "\Help\PDF_Splitter_and_Merger.htm"), Application.StartupPath)
-            Assert.Throws(Of Win32Exception)(Sub() m_menu.mnucontent.PerformClick())
-        End Sub)
+        ' Mono 6.8's shell execute hands no document on to a browser, so the hand-off ends in Win32Exception.
+        Assert.True(File.Exists(Path.GetDirectoryName(GetType(frmMenu).Assembly.Location) & "\Help\PDF_Splitter_and_Merger.htm"))
+        Assert.Throws(Of Win32Exception)(Sub() m_menu.mnucontent.PerformClick())
     End Sub
 
     <Fact>
     Public Sub ExitClosesProgram()
-        Ui.Run(Sub()
-            m_menu.mnuexit.PerformClick()
-            Assert.True(m_menu.IsDisposed)
-            Assert.Empty(Application.OpenForms)
-        End Sub)
+        m_menu.mnuexit.PerformClick()
+        Assert.True(m_menu.IsDisposed)
+        Assert.Empty(Application.OpenForms)
     End Sub
 End Class

@@ -11,41 +11,6 @@ Friend Module Ui
     Public ReadOnly TrialKeyFile As String = Environment.GetFolderPath(Environment.SpecialFolder.System) & "\janhsn.xml"
     ''' <summary>The text of each message box that the answers closed, in order.</summary>
     Public ReadOnly Messages As New List(Of String)
-    Private ReadOnly m_work As New Concurrent.BlockingCollection(Of Action)
-    Private ReadOnly m_uiThread As Threading.Thread = StartUiThread()
-
-    Private Function StartUiThread() As Threading.Thread
-        Dim thread As New Threading.Thread(Sub()
-                                               For Each work As Action In m_work.GetConsumingEnumerable()
-                                                   work()
-                                               Next
-                                           End Sub)
-        thread.IsBackground = True
-        thread.SetApartmentState(Threading.ApartmentState.STA)
-        thread.Start()
-        Return thread
-    End Function
-
-    ''' <summary>
-    ''' Runs a test's work on the one thread that owns every window, as in the program: Mono posts
-    ''' the quit message of a closed frmMenu to the queue of the thread that made the first window.
-    ''' </summary>
-    Public Sub Run(ByVal work As Action)
-        Dim failure As Exception = Nothing
-        Using done As New Threading.ManualResetEventSlim()
-            m_work.Add(Sub()
-                           Try
-                               work()
-                           Catch ex As Exception
-                               failure = ex
-                           Finally
-                               done.Set()
-                           End Try
-                       End Sub)
-            done.Wait()
-        End Using
-        If failure IsNot Nothing Then Runtime.ExceptionServices.ExceptionDispatchInfo.Capture(failure).Throw()
-    End Sub
 
     ''' <summary>
     ''' Hands the newest modal dialog to the next answer, and closes it when none is left; a message
@@ -87,9 +52,9 @@ Friend Module Ui
         Return menu
     End Function
 
-    ''' <summary>Clicks a control while the answers run.</summary>
-    Public Sub Click(ByVal item As Object, ByVal ParamArray answers() As Action(Of Form))
-        Using timer As Timer = Answer(answers)
+    ''' <summary>Clicks a button or menu item, recording and closing the message boxes it shows.</summary>
+    Public Sub Click(ByVal item As Object)
+        Using timer As Timer = Answer()
             item.PerformClick()
         End Using
     End Sub

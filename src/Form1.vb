@@ -19,31 +19,32 @@ Partial Public Class Form1
 		OpenFileDialog1.Multiselect = False
 		If OpenFileDialog1.ShowDialog() = DialogResult.OK Then
 			txtSplitFile.Text = OpenFileDialog1.FileName
-			ReadPageCount()
+			Dim src As Doc = ReadSource()
+			If src IsNot Nothing Then src.Dispose()
 		End If
 	End Sub
 
 	''' <summary>
-	''' Reads the chosen file's page count into totalPages(0) and shows it; False, with a message,
-	''' when no file is chosen or it isn't a readable PDF.
+	''' Reads the chosen file and shows its page count, kept in totalPages(0); Nothing, with a
+	''' message, when no file is chosen or it isn't a readable PDF. The caller disposes the Doc.
 	''' </summary>
-	Private Function ReadPageCount() As Boolean
+	Private Function ReadSource() As Doc
 		lblPageCount.Text = ""
 		If txtSplitFile.Text = "" Then
 			MsgBox("Please choose the PDF file to split.")
-			Return False
+			Return Nothing
 		End If
+		Dim src As New Doc
 		Try
-			Using src As New Doc
-				src.Read(txtSplitFile.Text)
-				totalPages(0) = src.PageCount
-			End Using
+			src.Read(txtSplitFile.Text)
 		Catch ex As Exception
+			src.Dispose()
 			MsgBox("The file " & txtSplitFile.Text & " is not a readable PDF file.")
-			Return False
+			Return Nothing
 		End Try
+		totalPages(0) = src.PageCount
 		lblPageCount.Text = "Pages: " & CStr(totalPages(0))
-		Return True
+		Return src
 	End Function
 
 	''' <summary>
@@ -73,26 +74,25 @@ Partial Public Class Form1
 		Dim sNames() As String = splitFileNames
 		Dim sPaths() As String = splitFilePath
 
-		If Not ReadPageCount() Then Exit Sub
-		If rdoEveryN.Checked Then
-			If Not Integer.TryParse(txtEveryN.Text, nEvery) OrElse nEvery < 1 Then
-				MsgBox("The number of pages per file must be a whole number of at least 1.")
-				Exit Sub
+		Using src As Doc = ReadSource()
+			If src Is Nothing Then Exit Sub
+			If rdoEveryN.Checked Then
+				If Not Integer.TryParse(txtEveryN.Text, nEvery) OrElse nEvery < 1 Then
+					MsgBox("The number of pages per file must be a whole number of at least 1.")
+					Exit Sub
+				End If
+				nParts = (totalPages(0) + nEvery - 1) \ nEvery
+				If nParts > SPLITMAXID + 1 Then
+					MsgBox("At most " & CStr(SPLITMAXID + 1) & " files can be split at a time.")
+					Exit Sub
+				End If
+				sNames = splitNFileNames
+				sPaths = splitNFilePath
+			Else
+				nParts = ParseRanges(txtRanges.Text, totalPages(0))
+				If nParts < 0 Then Exit Sub
 			End If
-			nParts = (totalPages(0) + nEvery - 1) \ nEvery
-			If nParts > SPLITMAXID + 1 Then
-				MsgBox("At most " & CStr(SPLITMAXID + 1) & " files can be split at a time.")
-				Exit Sub
-			End If
-			sNames = splitNFileNames
-			sPaths = splitNFilePath
-		Else
-			nParts = ParseRanges(txtRanges.Text, totalPages(0))
-			If nParts < 0 Then Exit Sub
-		End If
 
-		Using src As New Doc
-			src.Read(txtSplitFile.Text)
 			For i As Integer = 0 To nParts - 1
 				sNames(i) = Path.GetFileNameWithoutExtension(txtSplitFile.Text) & "_" & CStr(i + 1) & ".pdf"
 				sPaths(i) = Path.Combine(Path.GetDirectoryName(Path.GetFullPath(txtSplitFile.Text)), sNames(i))

@@ -40,7 +40,7 @@ Module PdfHelpers
 	''' Any existing file is overwritten. The function returns True only when the write and close
 	''' both succeed.
 	''' </summary>
-	Public Function SaveTextToFile(ByVal strData As String, ByVal FullPath As String, Optional ByVal ErrInfo As String = "") As Boolean
+	Public Function SaveTextToFile(ByVal strData As String, ByVal FullPath As String, Optional ByRef ErrInfo As String = "") As Boolean
         Dim bAns As Boolean = False
 		Dim objReader As StreamWriter
 
